@@ -10,7 +10,7 @@ namespace Sample
 	public class WebForm1 : System.Web.UI.Page
 	{
 
-		public DataSet1 dataSet11;
+		public Dataset1 dataSet11;
 	
 		protected OleDbConnection oleDbCon;
 		protected OleDbDataAdapter oleDbDataAdp;
@@ -86,7 +86,7 @@ namespace Sample
 			this.oleDbCon = new System.Data.OleDb.OleDbConnection();
 			this.oleDbDataAdp = new System.Data.OleDb.OleDbDataAdapter();
 			this.oleDbSelectCommand1 = new System.Data.OleDb.OleDbCommand();
-			this.dataSet11 = new Sample.DataSet1();
+			this.dataSet11 = new Sample.Dataset1();
 			((System.ComponentModel.ISupportInitialize)(this.dataSet11)).BeginInit();
 			this.cmbNENDO.DataBinding += new System.EventHandler(this.OnDataBind1);
 			// 
