@@ -50,7 +50,7 @@ namespace Sample
 					if ( cReport.IsValidParams() ) {
 						//帳票印刷とRedirect
 						cReport.Create( oleDbCon );
-						Response.Redirect( cReport.FileName + ".Pdf" );
+						Response.Redirect( cReport.FileName + ".PDF" );
 					}
 					else {
 						Response.Redirect( "ParamErr.htm" );

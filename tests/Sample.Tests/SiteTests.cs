@@ -42,6 +42,20 @@ namespace Sample.Tests
 		}
 
 		[Fact]
+		public async Task ReferenceScreenShowsCallerAndExaminationYears() {
+			string html = await Client.GetStringAsync( "WebForm1.aspx" );
+			Assert.Contains( "value=\"127.0.0.1\" name=\"FileName\"", html );
+			Assert.Matches( "<option value=\"K1\">2020</option>\\s*<option value=\"K2\">2021</option>\\s*<option value=\"K3\">2022</option>", html );
+		}
+
+		[Fact]
+		public async Task MissingParametersRedirectToParamErr() {
+			Assert.EndsWith( "/ParamErr.htm", ( await Redirect( "TYPE=1&FILENAME=f&CODE1=K1" ) ).OriginalString );
+			Assert.EndsWith( "/ParamErr.htm", ( await Redirect( "TYPE=2&FILENAME=f&FISCALYEAR=2021&CODE1=K2&CODE3=K3" ) ).OriginalString );
+			Assert.Equal( HttpStatusCode.OK, ( await Client.GetAsync( "ParamErr.htm" ) ).StatusCode );
+		}
+
+		[Fact]
 		public async Task EmployeeListPagesBy26RowsAndDepartment() {
 			Task<Uri> pdf = Redirect( "TYPE=1&FILENAME=list.2020&FISCALYEAR=2020&CODE1=K1" );
 			Assert.EndsWith( "/list_2020.PDF", ( await pdf ).OriginalString );
