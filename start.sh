@@ -13,6 +13,6 @@ mono=$!
 nginx -p "$run" -c "$PWD/nginx.conf" &
 web=$!
 trap 'exit' INT TERM
-trap 'kill $mono $web 2>/dev/null; rm -rf "$run"' EXIT
+trap 'kill $mono $web 2>/dev/null; wait; rm -rf "$run"' EXIT
 echo "Serving http://127.0.0.1:8080/WebForm1.aspx until stopped (Ctrl-C)"
 wait -n
