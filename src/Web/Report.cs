@@ -167,7 +167,7 @@ namespace Sample
 				}
 			case Type.Type3:
 				//未使用
-				if ( !_IsEmpty( this.Path ) && !_IsEmpty( this.Condition1 ) && !_IsEmpty( this.Condition2 ) && !_IsEmpty( this.Condition3 ) && !_IsEmpty( this.Condition3 ) ) {
+				if ( !_IsEmpty( this.Path ) && !_IsEmpty( this.Condition1 ) && !_IsEmpty( this.Condition2 ) && !_IsEmpty( this.Condition3 ) && !_IsEmpty( this.Condition4 ) ) {
 					return true;
 				}
 				else {
@@ -324,7 +324,7 @@ namespace Sample
 
 				oColl = WrRep.Layers[ 1 ].Objects;
 
-				sSectionName = Rows[0]["所属部署名"].ToString();
+				if ( Rows.Count > 0 ) sSectionName = Rows[0]["所属部署名"].ToString();
 
 				//年度の印刷
 				oColl[ "txtFiscalYear" ].Text = this.Condition1; 
@@ -337,7 +337,7 @@ namespace Sample
 					//部署名が切り替わったら印刷
 					if ( sSectionName != Row1["所属部署名"].ToString() ) {
 						oColl[ "numCount" ].Number = lCount;
-						WrPdf.ReportPrint( WrRep ); //印刷
+						if ( lCount > 0 ) WrPdf.ReportPrint( WrRep ); //印刷
 						WrRep.ClearData();
 						lCount = 0;
 						
@@ -369,6 +369,7 @@ namespace Sample
 
 					//Rowの印刷
 					if ( lCount >= 26 ) {
+						oColl[ "numCount" ].Number = lCount;
 						WrPdf.ReportPrint( WrRep ); //印刷
 						WrRep.ClearData();
 						lCount = 0;

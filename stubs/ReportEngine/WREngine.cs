@@ -1,5 +1,6 @@
 // A plain stand-in for the commercial report engine: it reads a layout in its own plain
-// text format, keeps the values set on its objects and writes one PDF page per ReportPrint.
+// text format, keeps the values set on its objects and writes one PDF page per ReportPrint
+// (a blank page when nothing was printed, as a PDF needs one).
 // Layout: "layer N" starts layer N; every other line names an object of that layer, and the
 // names after the first on a line are the objects nested in that group; # starts a comment.
 using System;
@@ -94,9 +95,12 @@ namespace SoftWing.WingReport.V31
 		}
 
 		/// <summary>
-		/// PDFの書き出し（日本語は埋め込まないCIDフォント、UniJIS-UCS2-H）
+		/// PDFの書き出し（日本語は埋め込まないCIDフォント、UniJIS-UCS2-H）、印刷がなければ白紙1ページ
 		/// </summary>
 		public void ClosePDFFile() {
+			if ( Pages.Count == 0 ) {
+				Pages.Add( "" );
+			}
 			string kids = "";
 			for ( int i = 0; i < Pages.Count; i++ ) {
 				kids += ( 6 + 2 * i ) + " 0 R ";

@@ -67,12 +67,16 @@ namespace Sample.Tests
 			Assert.Contains( "Data01: E01 社員1 しゃいん1 A 男 " + new DateTime( 1980, 1, 2 ).ToShortDateString(), pages[0] );
 			Assert.Contains( "Data02: E02 社員2 しゃいん2 A 女", pages[0] );
 			Assert.Contains( "社員26", pages[0] );
+			Assert.Contains( "numCount: 26", pages[0] );
 			Assert.DoesNotContain( "社員27", pages[0] );
 			Assert.Contains( "numCount: 4", pages[1] );
 			Assert.Contains( "社員30", pages[1] );
 			Assert.Contains( "txtSecName: 営業部", pages[2] );
 			Assert.Contains( "numCount: 3", pages[2] );
 			Assert.Contains( "社員33", pages[2] );
+
+			pages = await PdfPages( Redirect( "TYPE=1&FILENAME=none&FISCALYEAR=2023&CODE1=K4" ) );
+			Assert.DoesNotContain( "Data01", pages.Single() );
 		}
 
 		[Fact]
